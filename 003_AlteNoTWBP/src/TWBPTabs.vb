@@ -56,6 +56,9 @@ Public Class TWBPTabs
         ' TabContainer.
         TabContainer.NewTabButton._Parent = TabContainer
 
+        ' Mono's font scaling widens this control but not the bar anchored across it.
+        TabContainer.Width = Width
+
     End Sub
 
     Event NewTabButtonPressed(ByVal sender As NewTabButton, ByVal e As EventArgs)
