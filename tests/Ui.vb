@@ -1,3 +1,6 @@
+' The tests share one display thread's worth of windows and one listener: they run one at a time.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' Drives Windows Forms from a test: pumps the message loop, and raises the mouse and key events a
 ''' user's input would raise.
@@ -31,6 +34,10 @@ Module Ui
     Sub PressEnter(ByVal target As Control)
         Raise(target, "OnKeyDown", New KeyEventArgs(Keys.Enter))
     End Sub
+
+    Function TabTitled(ByVal tab As AlteNo.TWBP.Tab, ByVal title As String) As Boolean
+        Return WaitFor(Function() tab.TabTitle = title)
+    End Function
 
     Function Snapshot(ByVal target As Control) As Bitmap
         Dim image As New Bitmap(target.Width, target.Height)

@@ -28,10 +28,12 @@ Public Class BrowserForm
                     Dim getUriResponse As System.Net.WebRequest = System.Net.WebRequest.Create(getFaviconURL)
                     ' GetResponse throws on a non-success status, and Image.FromStream throws if
                     ' the body is not an image. Either way the Catch below sets the stock icon.
-                    Dim getMyHttpWebResponse As System.Net.HttpWebResponse = CType(getUriResponse.GetResponse(), System.Net.HttpWebResponse)
+                    ' The response is closed so that its connection is free for the next request.
+                    Using getMyHttpWebResponse As System.Net.HttpWebResponse = CType(getUriResponse.GetResponse(), System.Net.HttpWebResponse)
                     Dim getResponseStream As System.IO.Stream = getMyHttpWebResponse.GetResponseStream()
                     Dim faviconImage As System.Drawing.Image = System.Drawing.Image.FromStream(getResponseStream)
                     myTab.TabIcon = faviconImage
+                    End Using
                 End If
             Catch ex As Exception
                 myTab.TabIcon = My.Resources.Resources.world_icon.ToBitmap

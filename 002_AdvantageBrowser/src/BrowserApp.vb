@@ -59,12 +59,14 @@ Public Class BrowserApp
                 Dim request As WebRequest = HttpWebRequest.Create(searchTerm) 'Creating webrequest to get to the file
                 ' The request is synchronous, so this handler waits until the server answers or
                 ' the request fails.
-                Dim response As HttpWebResponse = DirectCast(request.GetResponse(), HttpWebResponse) 'Getting response from webrequest
+                ' The response is closed so that its connection is free for the next request.
+                Using response As HttpWebResponse = DirectCast(request.GetResponse(), HttpWebResponse) 'Getting response from webrequest
 
                 Dim responseStream As Stream = response.GetResponseStream() 'Creating responsestream from webrequest
                 favicon = Image.FromStream(responseStream) 'Creating image from responsestream
 
                 tab.TabIcon = favicon 'Setting the new favicon
+                End Using
             End If
         Catch ex As Exception
             'If icon failed to set, using back-up icon
