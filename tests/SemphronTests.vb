@@ -104,9 +104,9 @@ Public Class SemphronTests
 
         TypeAddress(Url("two.html"))
         Assert.True(TabTitled(selectedTab, "Page Two"))
-        Dim before As Integer = Requested("two.html")
+        Dim before As Integer = Requested(Url("two.html"))
         Click(browser.NavReload, MouseButtons.Left, 5, 5)
-        Assert.True(WaitFor(Function() Requested("two.html") = before + 1))
+        Assert.True(WaitFor(Function() Requested(Url("two.html")) = before + 1))
     End Sub
 
     <Fact>

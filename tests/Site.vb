@@ -3,7 +3,8 @@ Imports System.Net
 ''' <summary>
 ''' The pages the tests browse, served on http://localhost/ (port 80, where the browsers ask for
 ''' /favicon.ico). /slow.html answers after two seconds; /favicon.ico is a red square while
-''' ServeFavicon is True, else missing.
+''' ServeFavicon is True, else missing. Set as the proxy, it answers for any host, so that no
+''' request leaves this machine.
 ''' </summary>
 Module Site
 
@@ -14,7 +15,7 @@ Module Site
     Function Url(ByVal path As String) As String
         If listener Is Nothing Then
             listener = New HttpListener
-            listener.Prefixes.Add("http://localhost:80/")
+            listener.Prefixes.Add("http://*:80/")
             listener.Start()
             Dim serving As New Threading.Thread(AddressOf Serve) With {.IsBackground = True}
             serving.Start()
@@ -22,8 +23,11 @@ Module Site
         Return "http://localhost/" & path
     End Function
 
-    Function Requested(ByVal path As String) As Integer
-        Return requests.Where(Function(p) p = "/" & path).Count()
+    ''' <summary>
+    ''' How often the address was asked for.
+    ''' </summary>
+    Function Requested(ByVal address As String) As Integer
+        Return requests.Where(Function(p) p = address).Count()
     End Function
 
     Private Sub Serve()
@@ -35,11 +39,11 @@ Module Site
 
     Private Sub Answer(ByVal context As HttpListenerContext)
         Dim path As String = context.Request.Url.AbsolutePath
-        requests.Enqueue(path)
+        requests.Enqueue(context.Request.Url.AbsoluteUri)
         Dim body As Byte() = Nothing
         Select Case path
             Case "/one.html"
-                body = Page("Page One", "<p>First page.</p><a href=""two.html"">Two</a><a href=""two.html"" target=""_blank"">Pop</a>")
+                body = Page("Page One", "<p>First page.</p><a href=""two.html"">Two</a><a href=""two.html?pop"" target=""_blank"">Pop</a>")
             Case "/two.html"
                 body = Page("Page Two", "<p>Second page.</p>")
             Case "/slow.html"

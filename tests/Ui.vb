@@ -27,6 +27,10 @@ Module Ui
         Raise(target, "OnMouseClick", New MouseEventArgs(button, 1, x, y, 0))
     End Sub
 
+    Sub MoveMouse(ByVal target As Control, ByVal x As Integer, ByVal y As Integer)
+        Raise(target, "OnMouseMove", New MouseEventArgs(MouseButtons.None, 0, x, y, 0))
+    End Sub
+
     Sub Hover(ByVal target As Control, ByVal entering As Boolean)
         Raise(target, If(entering, "OnMouseEnter", "OnMouseLeave"), EventArgs.Empty)
     End Sub
