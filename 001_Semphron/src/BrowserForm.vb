@@ -30,9 +30,9 @@ Public Class BrowserForm
                     ' the body is not an image. Either way the Catch below sets the stock icon.
                     ' The response is closed so that its connection is free for the next request.
                     Using getMyHttpWebResponse As System.Net.HttpWebResponse = CType(getUriResponse.GetResponse(), System.Net.HttpWebResponse)
-                    Dim getResponseStream As System.IO.Stream = getMyHttpWebResponse.GetResponseStream()
-                    Dim faviconImage As System.Drawing.Image = System.Drawing.Image.FromStream(getResponseStream)
-                    myTab.TabIcon = faviconImage
+                        Dim getResponseStream As System.IO.Stream = getMyHttpWebResponse.GetResponseStream()
+                        Dim faviconImage As System.Drawing.Image = System.Drawing.Image.FromStream(getResponseStream)
+                        myTab.TabIcon = faviconImage
                     End Using
                 End If
             Catch ex As Exception

@@ -62,10 +62,10 @@ Public Class BrowserApp
                 ' The response is closed so that its connection is free for the next request.
                 Using response As HttpWebResponse = DirectCast(request.GetResponse(), HttpWebResponse) 'Getting response from webrequest
 
-                Dim responseStream As Stream = response.GetResponseStream() 'Creating responsestream from webrequest
-                favicon = Image.FromStream(responseStream) 'Creating image from responsestream
+                    Dim responseStream As Stream = response.GetResponseStream() 'Creating responsestream from webrequest
+                    favicon = Image.FromStream(responseStream) 'Creating image from responsestream
 
-                tab.TabIcon = favicon 'Setting the new favicon
+                    tab.TabIcon = favicon 'Setting the new favicon
                 End Using
             End If
         Catch ex As Exception
