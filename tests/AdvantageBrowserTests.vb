@@ -117,6 +117,13 @@ Public Class AdvantageBrowserTests
         ServeFavicon = False
         TypeAddress(Url("two.html"))
         Assert.True(WaitFor(Function() CType(selectedTab(main).TabIcon, Bitmap).GetPixel(8, 8).A = 0))
+
+        ' The failed lookups left no connection held: the next site's icon still comes.
+        TypeAddress(Url("one.html"))
+        Assert.True(TabTitled(selectedTab(main), "Page One"))
+        ServeFavicon = True
+        TypeAddress(Url("two.html"))
+        Assert.True(WaitFor(Function() CType(selectedTab(main).TabIcon, Bitmap).GetPixel(8, 8).ToArgb() = Color.Red.ToArgb()))
     End Sub
 
     <Fact>

@@ -70,6 +70,11 @@ Public Class SemphronTests
         ServeFavicon = False
         TypeAddress(Url("two.html"))
         Assert.True(WaitFor(Function() SameSize(Global.Semphron.My.Resources.world_icon.ToBitmap(), selectedTab.TabIcon) AndAlso CType(selectedTab.TabIcon, Bitmap).GetPixel(8, 8).A = 0))
+
+        ' The failed lookups left no connection held: the next site's icon still comes.
+        ServeFavicon = True
+        TypeAddress(Url("one.html"))
+        Assert.True(WaitFor(Function() CType(selectedTab.TabIcon, Bitmap).GetPixel(8, 8).ToArgb() = Color.Red.ToArgb()))
     End Sub
 
     <Fact>

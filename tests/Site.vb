@@ -3,7 +3,7 @@ Imports System.Net
 ''' <summary>
 ''' The pages the tests browse, served on http://localhost/ (port 80, where the browsers ask for
 ''' /favicon.ico). /slow.html answers after two seconds; /favicon.ico is a red square while
-''' ServeFavicon is True, else missing. Set as the proxy, it answers for any host, so that no
+''' ServeFavicon is True, else a page, as some sites answer any address. Set as the proxy, it answers for any host, so that no
 ''' request leaves this machine.
 ''' </summary>
 Module Site
@@ -50,13 +50,14 @@ Module Site
                 Threading.Thread.Sleep(2000)
                 body = Page("Slow Page", "<p>At last.</p>")
             Case "/favicon.ico"
-                If ServeFavicon Then body = RedSquare()
+                body = If(ServeFavicon, RedSquare(), Page("No Icon", "<p>" & New String("-"c, 1000) & "</p>"))
         End Select
         If body Is Nothing Then
             context.Response.StatusCode = 404
             body = New Byte() {}
         End If
         Try
+            context.Response.ContentLength64 = body.Length
             context.Response.OutputStream.Write(body, 0, body.Length)
             context.Response.Close()
         Catch ex As Exception

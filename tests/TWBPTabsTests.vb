@@ -111,7 +111,7 @@ Public Class TWBPTabsTests
         bar.RemoveTab(2)
         Assert.Same(first, bar.getSelectedTab())
 
-        ' The previous index is past the end once the strip shrinks: the tab below it is taken.
+        ' The previously selected tab sat right of the removed one: it is found in its new slot.
         AddForm(False).SelectTab()
         second.SelectTab()
         bar.RemoveTab(1)

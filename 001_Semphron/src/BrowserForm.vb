@@ -36,6 +36,8 @@ Public Class BrowserForm
                     End Using
                 End If
             Catch ex As Exception
+                ' A non-success answer holds its connection as well until it is closed.
+                TryCast(ex, System.Net.WebException)?.Response?.Close()
                 myTab.TabIcon = My.Resources.Resources.world_icon.ToBitmap
             End Try
         Else

@@ -69,6 +69,8 @@ Public Class BrowserApp
                 End Using
             End If
         Catch ex As Exception
+            ' A non-success answer holds its connection as well until it is closed.
+            TryCast(ex, WebException)?.Response?.Close()
             'If icon failed to set, using back-up icon
             tab.TabIcon = My.Resources.Resources.world_icon
 

@@ -84,7 +84,9 @@ Public Class TWBPTabs
             ' Centres the 400x150 image; a panel 873 wide puts it at x = 236.
             e.Graphics.DrawImage(My.Resources.twbp, (TabInstanceContainer.Width - 400) \ 2, (TabInstanceContainer.Height - 150) \ 2, 400, 150)
 
-            e.Graphics.DrawString("TWBPTabs control" & ControlChars.CrLf & "Developed by Alex Sample" & ControlChars.CrLf & "Licensed under the GPL ver. 3." & ControlChars.CrLf & ControlChars.CrLf & "Please credit me when using this control.", New Font("Segoe UI", 12, FontStyle.Italic, GraphicsUnit.Pixel, CByte(0)), Brushes.Black, New PointF(0, 0))
+            Using designerFont As New Font("Segoe UI", 12, FontStyle.Italic, GraphicsUnit.Pixel, CByte(0))
+                e.Graphics.DrawString("TWBPTabs control" & ControlChars.CrLf & "Developed by Alex Sample" & ControlChars.CrLf & "Licensed under the GPL ver. 3." & ControlChars.CrLf & ControlChars.CrLf & "Please credit me when using this control.", designerFont, Brushes.Black, New PointF(0, 0))
+            End Using
         End If
 
     End Sub

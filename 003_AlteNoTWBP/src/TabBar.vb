@@ -93,6 +93,8 @@ Public Class TabBar
                     TabCollection(i).Index -= 1
                     TabCollection(i - 1) = TabCollection(i)
                 Next
+                ' The remembered tab moves with them.
+                If lastSelectedTabIndex > TabIndex Then lastSelectedTabIndex -= 1
             End If
 
             ' After the shift the final slot duplicates its neighbour, so it is cleared and
