@@ -113,7 +113,7 @@ Public Class AdvantageBrowserTests
 
     <Fact>
     Sub TabIcon_IsTheSiteFavicon_ElseTheWorldIcon()
-        Assert.True(WaitFor(Function() selectedTab(main).TabIcon IsNot Nothing AndAlso CType(selectedTab(main).TabIcon, Bitmap).GetPixel(8, 8).ToArgb() = Color.Red.ToArgb()))
+        Assert.True(WaitFor(Function() IsServedFavicon(selectedTab(main).TabIcon)))
         ServeFavicon = False
         TypeAddress(Url("two.html"))
         Assert.True(WaitFor(Function() CType(selectedTab(main).TabIcon, Bitmap).GetPixel(8, 8).A = 0))
@@ -123,7 +123,7 @@ Public Class AdvantageBrowserTests
         Assert.True(TabTitled(selectedTab(main), "Page One"))
         ServeFavicon = True
         TypeAddress(Url("two.html"))
-        Assert.True(WaitFor(Function() CType(selectedTab(main).TabIcon, Bitmap).GetPixel(8, 8).ToArgb() = Color.Red.ToArgb()))
+        Assert.True(WaitFor(Function() IsServedFavicon(selectedTab(main).TabIcon)))
     End Sub
 
     <Fact>

@@ -65,7 +65,7 @@ Public Class SemphronTests
     <Fact>
     Sub TabIcon_IsTheSiteFavicon_ElseTheWorldIcon()
         TypeAddress(Url("one.html"))
-        Assert.True(WaitFor(Function() selectedTab.TabIcon IsNot Nothing AndAlso CType(selectedTab.TabIcon, Bitmap).GetPixel(8, 8).ToArgb() = Color.Red.ToArgb()))
+        Assert.True(WaitFor(Function() IsServedFavicon(selectedTab.TabIcon)))
 
         ServeFavicon = False
         TypeAddress(Url("two.html"))
@@ -74,7 +74,7 @@ Public Class SemphronTests
         ' The failed lookups left no connection held: the next site's icon still comes.
         ServeFavicon = True
         TypeAddress(Url("one.html"))
-        Assert.True(WaitFor(Function() CType(selectedTab.TabIcon, Bitmap).GetPixel(8, 8).ToArgb() = Color.Red.ToArgb()))
+        Assert.True(WaitFor(Function() IsServedFavicon(selectedTab.TabIcon)))
     End Sub
 
     <Fact>

@@ -30,6 +30,13 @@ Module Site
         Return requests.Where(Function(p) p = address).Count()
     End Function
 
+    ''' <summary>
+    ''' Whether the image is the red square served as /favicon.ico.
+    ''' </summary>
+    Function IsServedFavicon(ByVal image As Image) As Boolean
+        Return image IsNot Nothing AndAlso CType(image, Bitmap).GetPixel(8, 8).ToArgb() = Color.Red.ToArgb()
+    End Function
+
     Private Sub Serve()
         Do
             Dim context As HttpListenerContext = listener.GetContext()
