@@ -14,7 +14,6 @@ Public Class TabBar
     Public TabCollection As Tab()
     Private pixelsSoFar As Integer = 0, tempLeftover As Integer = 0
     Private hasSelectedSomething As Boolean, lastSelectedTabIndex As Integer
-    Private tempTab1 As Tab, tempTab2 As Tab
 
     Function AddTab(ByVal form As Form, ByVal autoSelect As Boolean) As Tab
 
