@@ -5,7 +5,7 @@ Imports Awesomium.Core
 Imports Awesomium.Windows.Forms
 Public Class BrowserApp
     Private TryCreateUri As Uri
-    Private newtlink As String = Nothing
+    Private contextMenuLink As String = Nothing
 
     Public Sub Navigate(ByVal Address As String)
         ' RelativeOrAbsolute accepts almost any text. Text that still fails is silently ignored,
@@ -55,8 +55,8 @@ Public Class BrowserApp
                 Dim favicon As Image
                 ' The icon is always requested over http from the host root, whatever the page's
                 ' scheme. Hosts that are not DNS names keep their current icon.
-                Dim searchTerm As [String] = "http://" & url.Host & "/favicon.ico" 'Constructing the url of the favicon file
-                Dim request As WebRequest = HttpWebRequest.Create(searchTerm) 'Creating webrequest to get to the file
+                Dim faviconUrl As String = "http://" & url.Host & "/favicon.ico" 'Constructing the url of the favicon file
+                Dim request As WebRequest = HttpWebRequest.Create(faviconUrl) 'Creating webrequest to get to the file
                 ' The request is synchronous, so this handler waits until the server answers or
                 ' the request fails.
                 ' The response is closed so that its connection is free for the next request.
@@ -136,7 +136,7 @@ Public Class BrowserApp
     Private Sub Awesomium_Windows_Forms_WebControl_ShowContextMenu(sender As Object, e As Awesomium.Core.ContextMenuEventArgs) Handles WebControl.ShowContextMenu
         If (WebControl.HasTargetURL) Then
             ' The link is kept in a field so the menu handlers can use it after the menu closes.
-            newtlink = WebControl.TargetURL.ToString()
+            contextMenuLink = WebControl.TargetURL.ToString()
             WebBrowserMenu.Show(WebControl, New Point(e.Info.MouseX, e.Info.MouseY))
         End If
 
@@ -148,7 +148,7 @@ Public Class BrowserApp
         NewBrowserApp.Dock = DockStyle.Fill
         ' A Form must have TopLevel off before it can be placed inside a tab.
         NewBrowserApp.TopLevel = False
-        NewBrowserApp.Navigate(newtlink)
+        NewBrowserApp.Navigate(contextMenuLink)
         NewBrowserApp.Name = ""
         NewBrowserApp.Text = ""
         Try
@@ -159,7 +159,7 @@ Public Class BrowserApp
     End Sub
 
     Private Sub CopyLinkAddressToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles CopyLinkAddressToolStripMenuItem.Click
-        Clipboard.SetText(newtlink)
+        Clipboard.SetText(contextMenuLink)
     End Sub
 
     Private Sub OpenInNewWindowToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles OpenInNewWindowToolStripMenuItem.Click
@@ -168,7 +168,7 @@ Public Class BrowserApp
         NewBrowserApp.Dock = DockStyle.Fill
         NewBrowserApp.TopLevel = False
         NewMainApp.Show()
-        NewBrowserApp.Navigate(newtlink)
+        NewBrowserApp.Navigate(contextMenuLink)
         NewBrowserApp.Name = ""
         NewBrowserApp.Text = ""
         NewMainApp.TabControl.TabContainer.AddTab(NewBrowserApp, True)
@@ -181,7 +181,7 @@ Public Class BrowserApp
         NewBrowserApp.Dock = DockStyle.Fill
         NewBrowserApp.TopLevel = False
         PrivateForm.Show()
-        NewBrowserApp.Navigate(newtlink)
+        NewBrowserApp.Navigate(contextMenuLink)
         NewBrowserApp.Name = ""
         NewBrowserApp.Text = ""
         PrivateForm.TabControl.TabContainer.AddTab(NewBrowserApp, True)
