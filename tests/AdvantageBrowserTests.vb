@@ -3,7 +3,7 @@ Imports Awesomium.Windows.Forms
 Imports AdvantageMy = Advantage_Browser.My
 
 ''' <summary>
-''' Jobs A1-A9: the program's MainAppCopy, its default instance, with the BrowserApp tabs, menus and
+''' The program's MainAppCopy, its default instance, with the BrowserApp tabs, menus and
 ''' windows its own code opens; pages come from Site.
 ''' </summary>
 Public Class AdvantageBrowserTests

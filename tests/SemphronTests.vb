@@ -1,7 +1,7 @@
 Imports Semphron
 
 ''' <summary>
-''' Jobs S1-S8: the program's MainForm, its default instance, with the BrowserForm tabs its own code
+''' The program's MainForm, its default instance, with the BrowserForm tabs its own code
 ''' adds; pages come from Site.
 ''' </summary>
 Public Class SemphronTests

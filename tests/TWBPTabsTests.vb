@@ -1,7 +1,7 @@
 Imports AlteNo.TWBP
 
 ''' <summary>
-''' Jobs T1-T7: a window hosting a TWBPTabs, forms added with AddTab, as a program uses the control.
+''' A window hosting a TWBPTabs, forms added with AddTab, as a program uses the control.
 ''' </summary>
 Public Class TWBPTabsTests
     Implements IDisposable
