@@ -3,8 +3,8 @@ Imports System.Net
 ''' <summary>
 ''' The pages the tests browse, served on http://localhost/ (port 80, where the browsers ask for
 ''' /favicon.ico). /slow.html answers after two seconds; /favicon.ico is a red square while
-''' ServeFavicon is True, else a page, as some sites answer any address. Set as the proxy, it answers for any host, so that no
-''' request leaves this machine.
+''' ServeFavicon is True, else a page, as some sites answer any address. Set as the proxy, it
+''' answers for any host, so that no request leaves this machine.
 ''' </summary>
 Module Site
 
